@@ -10,6 +10,7 @@ Namespace ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope()>
 Public Class admin_users_addlocalgroups_aspx
     Inherits Global.admin_users_addlocalgroups
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Private Shared initialized As Boolean
     Private Shared fileDependencies As Object

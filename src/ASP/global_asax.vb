@@ -1,0 +1,6 @@
+Namespace ASP
+    ' The application class that the page's ApplicationInstance property casts to.
+    Public Class global_asax
+        Inherits System.Web.HttpApplication
+    End Class
+End Namespace
