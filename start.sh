@@ -22,7 +22,7 @@ dotnet build stubs/SignIn/SignIn.vbproj -nologo -v q
 dotnet build src/App.vbproj -nologo -v q
 
 pids=()
-stop() { for pid in "${pids[@]}"; do kill "$pid" 2>/dev/null || true; done; }
+stop() { for ((i = ${#pids[@]} - 1; i >= 0; i--)); do kill "${pids[i]}" 2>/dev/null || true; done; }
 trap stop EXIT
 
 read -r version cluster _ < <(pg_lsclusters -h | head -n 1)
