@@ -13,7 +13,7 @@ Public Class admin_users_addlocalgroups_aspx
     Implements System.Web.SessionState.IRequiresSessionState
 
     Private Shared initialized As Boolean
-    Private Shared fileDependencies As Object
+    Private Shared wrappedFileDependencies As Object
     Private Shared pageInspectorSetTraceDataMethod As MethodInfo = LoadPageInspectorHelper("SetTraceData")
 
     <DebuggerNonUserCode()>
@@ -23,7 +23,7 @@ Public Class admin_users_addlocalgroups_aspx
             Dim dependencies(1) As String
             dependencies(0) = "~/admin/users/addlocalgroups.aspx"
             dependencies(1) = "~/admin/users/addlocalgroups.aspx.vb"
-            fileDependencies = GetWrappedFileDependencies(dependencies)
+            wrappedFileDependencies = GetWrappedFileDependencies(dependencies)
             initialized = True
         End If
         Server.ScriptTimeout = 30000000
@@ -753,7 +753,7 @@ Public Class admin_users_addlocalgroups_aspx
     Protected Overrides Sub FrameworkInitialize()
         MyBase.FrameworkInitialize()
         BuildControlTree(Me)
-        AddWrappedFileDependencies(fileDependencies)
+        AddWrappedFileDependencies(wrappedFileDependencies)
         Request.ValidateInput()
     End Sub
 
