@@ -225,7 +225,7 @@ Public Class admin_users_addlocalgroups_aspx
         tabStrip.ApplyStyleSheetSkin(Me)
         tabStrip.ID = "RadTabStrip1"
         tabStrip.Orientation = Telerik.Web.UI.TabStripOrientation.HorizontalTop
-        tabStrip.Width = New Unit(697.0R, UnitType.Pixel)
+        tabStrip.Width = New Unit(697, UnitType.Pixel)
         tabStrip.SelectedIndex = 0
         tabStrip.MultiPageID = "RadMultiPage1"
         tabStrip.Skin = "Metro"
@@ -280,7 +280,7 @@ Public Class admin_users_addlocalgroups_aspx
         SearchTextBox = textBox
         textBox.ApplyStyleSheetSkin(Me)
         textBox.ID = "SearchTextBox"
-        textBox.Width = New Unit(250.0R, UnitType.Pixel)
+        textBox.Width = New Unit(250, UnitType.Pixel)
         textBox.MaxLength = 50
         CType(textBox, IAttributeAccessor).SetAttribute("onkeydown", "if (event.keyCode == 13) { document.getElementById('SearchButton').click(); return false; }")
         SetPageInspectorTraceData(New Object() {textBox, Nothing, 3207, 194, False})
@@ -326,10 +326,8 @@ Public Class admin_users_addlocalgroups_aspx
         SearchResultsListBox = listBox
         listBox.ApplyStyleSheetSkin(Me)
         listBox.ID = "SearchResultsListBox"
-        Dim size As Unit = New Unit(415.0R, UnitType.Pixel)
-        listBox.Height = size
-        size = New Unit(300.0R, UnitType.Pixel)
-        listBox.Width = size
+        listBox.Height = New Unit(415, UnitType.Pixel)
+        listBox.Width = New Unit(300, UnitType.Pixel)
         listBox.Skin = "Metro"
         listBox.SelectionMode = Telerik.Web.UI.ListBoxSelectionMode.Multiple
         listBox.Sort = Telerik.Web.UI.RadListBoxSort.Ascending
@@ -376,10 +374,8 @@ Public Class admin_users_addlocalgroups_aspx
         GrantButton = button
         button.ApplyStyleSheetSkin(Me)
         button.ID = "GrantButton"
-        Dim size As Unit = New Unit(24.0R, UnitType.Pixel)
-        button.Width = size
-        size = New Unit(24.0R, UnitType.Pixel)
-        button.Height = size
+        button.Width = New Unit(24, UnitType.Pixel)
+        button.Height = New Unit(24, UnitType.Pixel)
         button.Skin = "Metro"
         button.Text = ">>"
         button.CausesValidation = False
@@ -401,10 +397,8 @@ Public Class admin_users_addlocalgroups_aspx
         RevokeButton = button
         button.ApplyStyleSheetSkin(Me)
         button.ID = "RevokeButton"
-        Dim size As Unit = New Unit(24.0R, UnitType.Pixel)
-        button.Width = size
-        size = New Unit(24.0R, UnitType.Pixel)
-        button.Height = size
+        button.Width = New Unit(24, UnitType.Pixel)
+        button.Height = New Unit(24, UnitType.Pixel)
         button.Skin = "Metro"
         button.Text = "<<"
         button.CausesValidation = False
@@ -433,10 +427,8 @@ Public Class admin_users_addlocalgroups_aspx
         AddSecurityGroupListBox = listBox
         listBox.ApplyStyleSheetSkin(Me)
         listBox.ID = "AddSecurityGroupListBox"
-        Dim size As Unit = New Unit(415.0R, UnitType.Pixel)
-        listBox.Height = size
-        size = New Unit(300.0R, UnitType.Pixel)
-        listBox.Width = size
+        listBox.Height = New Unit(415, UnitType.Pixel)
+        listBox.Width = New Unit(300, UnitType.Pixel)
         listBox.Skin = "Metro"
         listBox.SelectionMode = Telerik.Web.UI.ListBoxSelectionMode.Multiple
         listBox.Sort = Telerik.Web.UI.RadListBoxSort.Ascending
@@ -550,8 +542,7 @@ Public Class admin_users_addlocalgroups_aspx
         Dim pageView As Telerik.Web.UI.RadPageView
         Dim endLiteral As LiteralControl
         Dim parser As IParserAccessor
-        Dim size As Unit = New Unit(695.0R, UnitType.Pixel)
-        multiPage.Width = size
+        multiPage.Width = New Unit(695, UnitType.Pixel)
         multiPage.CssClass = "multiPage"
         startLiteral = BuildMultiPageStartLiteral()
         parser = multiPage
@@ -648,10 +639,8 @@ Public Class admin_users_addlocalgroups_aspx
         Dim multiPage As Telerik.Web.UI.RadMultiPage
         Dim buttonsTableStart As LiteralControl
         Dim parser As IParserAccessor
-        Dim size As Unit = New Unit(100.0R, UnitType.Percentage)
-        panel.Width = size
-        size = New Unit(100.0R, UnitType.Percentage)
-        panel.Height = size
+        panel.Width = New Unit(100, UnitType.Percentage)
+        panel.Height = New Unit(100, UnitType.Percentage)
         panel.CssClass = "mainPanel"
         innerContainer = BuildInnerContainerLiteral()
         parser = panel
