@@ -48,8 +48,7 @@ Partial Class admin_users_addlocalgroups
     Sub QueryLocalSecurityGroups(ByVal UserId As String, ByVal SecurityGroupName As String)
 
         Dim SearchResultsListItem As RadListBoxItem
-        Dim Definition As String = "", CssClass As String = ""
-        Dim DT As New DataTable
+        Dim DT As DataTable
         ' Each search replaces the results, and only saved memberships are excluded, so groups
         ' already moved to the add list can be listed again.
         SearchResultsListBox.Items.Clear()
