@@ -18,7 +18,7 @@ Public Class PageTests
         AddGroup("Member")
         Execute("INSERT INTO SecurityGroupMembers VALUES ((SELECT SecurityGroupID FROM SecurityGroups WHERE SecurityGroupName = $1), $2, 'Jane Doe')", "Member " & Tag, ForUserID)
         AddGroup("Other")
-        Dim html As String = SignIn(True)
+        Dim html As String = SignIn()
         Dim expected As List(Of String) = Query("SELECT SecurityGroupName FROM SecurityGroups WHERE SecurityGroupID NOT IN (SELECT SecurityGroupID FROM SecurityGroupMembers WHERE UserID = $1)", ForUserID)
         Assert.Equal(expected.OrderBy(Function(name) name), Items(html, "SearchResultsListBox").OrderBy(Function(name) name))
         Assert.Contains("Other " & Tag, expected)
@@ -44,10 +44,10 @@ Public Class PageTests
     Public Sub FiltersByPartOfTheName()
         AddGroup("Alpha")
         AddGroup("Beta")
-        Dim html As String = SignIn(True)
-        html = Post(html, New Dictionary(Of String, String) From {{"SearchTextBox", "ALPHA " & Tag}, {"SearchButton.x", "1"}, {"SearchButton.y", "1"}})
+        Dim html As String = SignIn()
+        html = Search(html, "ALPHA " & Tag)
         Assert.Equal({"Alpha " & Tag}, Items(html, "SearchResultsListBox"))
-        html = Post(html, New Dictionary(Of String, String) From {{"SearchTextBox", ""}, {"SearchButton.x", "1"}, {"SearchButton.y", "1"}})
+        html = Search(html, "")
         Assert.Contains("Alpha " & Tag, Items(html, "SearchResultsListBox"))
         Assert.Contains("Beta " & Tag, Items(html, "SearchResultsListBox"))
     End Sub
@@ -57,7 +57,7 @@ Public Class PageTests
         AddGroup("A")
         AddGroup("B")
         AddGroup("C")
-        Dim html As String = Grant(SignIn(True), "A", "C")
+        Dim html As String = Grant(SignIn(), "A", "C")
         Assert.Equal({"A " & Tag, "C " & Tag}, Items(html, "AddSecurityGroupListBox").OrderBy(Function(name) name))
         Dim available As List(Of String) = Items(html, "SearchResultsListBox")
         Assert.Contains("B " & Tag, available)
@@ -69,7 +69,7 @@ Public Class PageTests
     Public Sub RevokeMovesTheChosenGroupsBack()
         AddGroup("A")
         AddGroup("B")
-        Dim html As String = Grant(SignIn(True), "A", "B")
+        Dim html As String = Grant(SignIn(), "A", "B")
         html = Post(html, New Dictionary(Of String, String) From {{"AddSecurityGroupListBox", Items(html, "AddSecurityGroupListBox").IndexOf("A " & Tag).ToString()}, {"RevokeButton", "<<"}})
         Assert.Equal({"B " & Tag}, Items(html, "AddSecurityGroupListBox"))
         Assert.Contains("A " & Tag, Items(html, "SearchResultsListBox"))
@@ -80,9 +80,9 @@ Public Class PageTests
         AddGroup("A")
         AddGroup("B")
         AddGroup("C")
-        Dim html As String = Grant(SignIn(True), "A", "B")
+        Dim html As String = Grant(SignIn(), "A", "B")
         ' A group already in the add list is listed by a new search and can be added again.
-        html = Post(html, New Dictionary(Of String, String) From {{"SearchTextBox", "A " & Tag}, {"SearchButton.x", "1"}, {"SearchButton.y", "1"}})
+        html = Search(html, "A " & Tag)
         html = Grant(html, "A")
         Assert.Equal(3, Items(html, "AddSecurityGroupListBox").Count)
         Dim response As HttpResponseMessage = PostForResponse(html, New Dictionary(Of String, String) From {{"__EVENTTARGET", "SaveButton"}})
@@ -90,7 +90,7 @@ Public Class PageTests
         Assert.EndsWith("default.aspx", response.Headers.Location.OriginalString)
         Assert.Equal({"A " & Tag, "B " & Tag}, Memberships())
 
-        response = PostForResponse(SignIn(True), New Dictionary(Of String, String) From {{"__EVENTTARGET", "SaveButton"}})
+        response = PostForResponse(SignIn(), New Dictionary(Of String, String) From {{"__EVENTTARGET", "SaveButton"}})
         Assert.EndsWith("default.aspx", response.Headers.Location.OriginalString)
         Assert.Equal(2, Memberships().Count)
     End Sub
@@ -98,18 +98,22 @@ Public Class PageTests
     <Fact>
     Public Sub CancelSavesNothing()
         AddGroup("A")
-        Dim response As HttpResponseMessage = PostForResponse(Grant(SignIn(True), "A"), New Dictionary(Of String, String) From {{"__EVENTTARGET", "CancelButton"}})
+        Dim response As HttpResponseMessage = PostForResponse(Grant(SignIn(), "A"), New Dictionary(Of String, String) From {{"__EVENTTARGET", "CancelButton"}})
         Assert.Equal(HttpStatusCode.Found, response.StatusCode)
         Assert.EndsWith("default.aspx", response.Headers.Location.OriginalString)
         Assert.Empty(Memberships())
     End Sub
 
-    ' Signs in through the sign-in stand-in, as a security administrator or not, and opens the page.
-    Private Function SignIn(ByVal admin As Boolean) As String
+    ' Signs in through the sign-in stand-in as a security administrator, and opens the page.
+    Private Function SignIn() As String
         Dim userID As String = "admin-" & Tag
-        If admin Then Execute("INSERT INTO SecurityAdminRoles VALUES ($1, 'PS User Accounts') ON CONFLICT DO NOTHING", userID)
+        Execute("INSERT INTO SecurityAdminRoles VALUES ($1, 'PS User Accounts') ON CONFLICT DO NOTHING", userID)
         Client.GetAsync("/signin.aspx?UserID=" & userID & "&ForUserID=" & ForUserID & "&ForFirstName=Jane&ForSurname=Doe&ReturnUrl=" & PagePath).Wait()
         Return Client.GetStringAsync(PagePath).Result
+    End Function
+
+    Private Function Search(ByVal html As String, ByVal text As String) As String
+        Return Post(html, New Dictionary(Of String, String) From {{"SearchTextBox", text}, {"SearchButton.x", "1"}, {"SearchButton.y", "1"}})
     End Function
 
     Private Function Grant(ByVal html As String, ParamArray names As String()) As String
